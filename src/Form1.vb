@@ -301,7 +301,6 @@ Public Class Form1
 
         ' Written to the working directory, replacing the previous result.
         Pic_b.Save("新图.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
-        Dim path As String() = Directory.GetFiles("c:\")
         PictureBox2.Image = Pic_b
 
     End Sub
