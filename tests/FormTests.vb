@@ -23,6 +23,14 @@ Public Class FormTests
         Return form.Controls.Find(name, True)(0)
     End Function
 
+    Sub Click(button As String)
+        CType(Find(button), Button).PerformClick()
+    End Sub
+
+    Function Shown(pictureBox As String) As Image
+        Return CType(Find(pictureBox), PictureBox).Image
+    End Function
+
     ''' <summary>A flat grey photo, or black with white bands 16 pixels high along its rows.</summary>
     Shared Function Drawn(width As Integer, height As Integer, grey As Integer, Optional striped As Boolean = False) As Bitmap
         Dim photo As New Bitmap(width, height)
@@ -64,7 +72,7 @@ Public Class FormTests
                     box.Controls.OfType(Of Button).First(Function(b) b.Text = answer).PerformClick()
                 End Sub
             ticks.Start()
-            CType(Find("Button1"), Button).PerformClick()
+            Click("Button1")
         End Using
         Return messages
     End Function
@@ -97,20 +105,20 @@ Public Class FormTests
     <Fact>
     Sub LoadScalesTheShorterSideTo1024AndKeepsTheOrientationRo90Chooses()
         Assert.Empty(Load(Saved(Drawn(1600, 2400, 0, striped:=True))))
-        Assert.Equal(New Size(1024, 1536), CType(Find("PictureBox1"), PictureBox).Image.Size)
+        Assert.Equal(New Size(1024, 1536), Shown("PictureBox1").Size)
     End Sub
 
     <Fact>
     Sub LoadWarnsAboutAPhotoUnder256Pixels()
         Assert.Equal({"原图长宽最好大于256像素"}, Load(Saved(Drawn(300, 200, Grey))))
-        Assert.NotNull(CType(Find("PictureBox1"), PictureBox).Image)
+        Assert.NotNull(Shown("PictureBox1"))
     End Sub
 
     <Fact>
     Sub CancelledLoadLeavesNothingToGenerate()
         Load(Nothing)
-        CType(Find("Button3"), Button).PerformClick()
-        Assert.Null(CType(Find("PictureBox1"), PictureBox).Image)
+        Click("Button3")
+        Assert.Null(Shown("PictureBox1"))
         Assert.False(IO.File.Exists("新图.bmp"))
     End Sub
 
@@ -126,10 +134,10 @@ Public Class FormTests
     <Fact>
     Sub GenerateSavesAndShowsTheTexture()
         LoadGrey()
-        CType(Find("Button3"), Button).PerformClick()
+        Click("Button3")
         Dim made = Texture()
         Assert.Equal(New Size(512, 256), made.Size)
-        Assert.Equal(made.Size, CType(Find("PictureBox2"), PictureBox).Image.Size)
+        Assert.Equal(made.Size, Shown("PictureBox2").Size)
         Assert.Equal({0, 32, 64, 96, 128, 160, 192, 224}, Lit(Function(y) made.GetPixel(64, y), 256))
     End Sub
 
@@ -160,19 +168,19 @@ Public Class FormTests
     <Fact>
     Sub RotateTurnsThePhotoAndRegenerates()
         LoadGrey()
-        Dim before = CType(Find("PictureBox1"), PictureBox).Image.Size
-        CType(Find("Button4"), Button).PerformClick()
-        Assert.Equal(New Size(before.Height, before.Width), CType(Find("PictureBox1"), PictureBox).Image.Size)
+        Dim before = Shown("PictureBox1").Size
+        Click("Button4")
+        Assert.Equal(New Size(before.Height, before.Width), Shown("PictureBox1").Size)
         Assert.True(IO.File.Exists("新图.bmp"))
     End Sub
 
     <Fact>
     Sub BevelClampsAt255AndAt0()
         LoadGrey(250)
-        CType(Find("Button3"), Button).PerformClick()
+        Click("Button3")
         Assert.Equal({255, 190}, {Texture().GetPixel(64, 0).R, Texture().GetPixel(64, 31).R})
         LoadGrey(20)
-        CType(Find("Button3"), Button).PerformClick()
+        Click("Button3")
         Assert.Equal({60, 0}, {Texture().GetPixel(64, 0).R, Texture().GetPixel(64, 31).R})
     End Sub
 End Class
