@@ -145,7 +145,8 @@ Public Class FormTests
     Sub StripCountRegeneratesWithRowsOfThatHeight()
         LoadGrey()
         CType(Find("R2"), RadioButton).Checked = True
-        Assert.Equal({0, 128}, Lit(Function(y) Texture().GetPixel(64, y), 256))
+        Dim made = Texture()
+        Assert.Equal({0, 128}, Lit(Function(y) made.GetPixel(64, y), 256))
     End Sub
 
     <Fact>
@@ -178,9 +179,11 @@ Public Class FormTests
     Sub BevelClampsAt255AndAt0()
         LoadGrey(250)
         Click("Button3")
-        Assert.Equal({255, 190}, {Texture().GetPixel(64, 0).R, Texture().GetPixel(64, 31).R})
+        Dim light = Texture()
+        Assert.Equal({255, 190}, {light.GetPixel(64, 0).R, light.GetPixel(64, 31).R})
         LoadGrey(20)
         Click("Button3")
-        Assert.Equal({60, 0}, {Texture().GetPixel(64, 0).R, Texture().GetPixel(64, 31).R})
+        Dim dark = Texture()
+        Assert.Equal({60, 0}, {dark.GetPixel(64, 0).R, dark.GetPixel(64, 31).R})
     End Sub
 End Class
