@@ -172,12 +172,15 @@ Public Class Form1
         Pic_s = New Bitmap(Rec.X, Rec.Y)
         Dim g0 = Graphics.FromImage(Pic_s)
         g0.DrawImage(img, 0, 0, New Rectangle(recTP, Rec), GraphicsUnit.Pixel)
+        g0.Dispose()
         '定位TagBmp
         Dim G1 = Graphics.FromImage(Pic_b)
         '在空白图片做倒角
         If CheckBox1.Checked Then Bev()
 
         G1.DrawImage(Pic_s, Px, Py)
+        G1.Dispose()
+        Pic_s.Dispose()
 
     End Sub
     ''' <summary>
@@ -217,7 +220,7 @@ Public Class Form1
 
         img.RotateFlip(RotateFlipType.Rotate270FlipNone)
         ReadBitmap(img, img_S)
-        Bl = img_S.Length / 3
+        Bl = img_S.Length / 2
         Br = Bl + img.Width * 3 - 1
 
         TimesR = 0 '清零

@@ -129,6 +129,13 @@ Public Class FormTests
         form.Ro90(photo)
         Assert.Equal(New Size(64, 96), photo.Size)
         Assert.All(Enumerable.Range(0, 96), Sub(y) Assert.Equal(photo.GetPixel(0, y), photo.GetPixel(63, y)))
+        ' Both turns sample their middle row; only the turned one crosses the band's stripes.
+        Dim band = Drawn(400, 300, Grey)
+        Using g = Graphics.FromImage(band)
+            g.DrawImageUnscaled(Drawn(21, 300, 0, striped:=True), 190, 0)
+        End Using
+        form.Ro90(band)
+        Assert.Equal(New Size(400, 300), band.Size)
     End Sub
 
     <Fact>
