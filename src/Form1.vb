@@ -319,11 +319,9 @@ Public Class Form1
     Sub ReadBitmap(ByVal R As Bitmap, ByRef data() As Byte)
         Dim bmd As BitmapData = R.LockBits(New Rectangle(0, 0, R.Width, R.Height), _
 ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        Dim PtrFirstPixel = bmd.Scan0
-        Dim position As Integer = bmd.Stride
-        Dim Size As Integer = R.Height * position
+        Dim Size As Integer = R.Height * bmd.Stride
         ReDim data(Size)
-        Marshal.Copy(PtrFirstPixel, data, 0, Size)
+        Marshal.Copy(bmd.Scan0, data, 0, Size)
         R.UnlockBits(bmd)
 
     End Sub
@@ -332,10 +330,8 @@ ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Dim bmd As BitmapData = R.LockBits(New Rectangle(0, 0, R.Width, R.Height), _
         ImageLockMode.WriteOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
 
-        Dim PtrFirstPixel = bmd.Scan0
-        Dim position As Integer = bmd.Stride
-        Dim Size As Integer = R.Height * position
-        Marshal.Copy(data, 0, PtrFirstPixel, Size)
+        Dim Size As Integer = R.Height * bmd.Stride
+        Marshal.Copy(data, 0, bmd.Scan0, Size)
         R.UnlockBits(bmd)
 
 
