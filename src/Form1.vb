@@ -194,7 +194,7 @@ Public Class Form1
         Dim Bl, Br As UInteger
         Dim Ttl As UShort
         Dim i As UInteger
-        Dim TimesL, TimesR As UInteger
+        Dim Mean, Deviation As UInteger
         Bl = img_S.Length / 2
         Br = Bl + img.Width * 3 - 1
 
@@ -202,45 +202,45 @@ Public Class Form1
         ' In 24bpp data the bytes run blue, green, red, so i + 1 samples green along one row.
         For i = Bl To Br Step 3
             Ttl += 1
-            TimesL += img_S(i + 1)
+            Mean += img_S(i + 1)
 
         Next
-        TimesL = TimesL / Ttl
+        Mean = Mean / Ttl
 
         For i = Bl To Br Step 3
-            TimesR += Abs(TimesL - CInt(img_S(i + 1)))
+            Deviation += Abs(Mean - CInt(img_S(i + 1)))
 
         Next
-        TimesR = TimesR / Ttl '每像素点平均偏差
+        Deviation = Deviation / Ttl '每像素点平均偏差
 
 
         '-------------------比较----------------
         Dim RoCompare As UInteger '高宽比辩别
-        RoCompare = TimesR
+        RoCompare = Deviation
 
         img.RotateFlip(RotateFlipType.Rotate270FlipNone)
         ReadBitmap(img, img_S)
         Bl = img_S.Length / 2
         Br = Bl + img.Width * 3 - 1
 
-        TimesR = 0 '清零
-        TimesL = 0
+        Deviation = 0 '清零
+        Mean = 0
         Ttl = 0
 
         For i = Bl To Br Step 3
             Ttl += 1
-            TimesL += img_S(i + 1)
+            Mean += img_S(i + 1)
         Next
-        TimesL = TimesL / Ttl
+        Mean = Mean / Ttl
 
         For i = Bl To Br Step 3
-            TimesR += Abs(TimesL - CInt(img_S(i + 1)))
+            Deviation += Abs(Mean - CInt(img_S(i + 1)))
 
         Next
-        TimesR = TimesR / Ttl '每像素点平均偏差
+        Deviation = Deviation / Ttl '每像素点平均偏差
         WriteBitmap(img, img_S)
         '高宽比例
-        If RoCompare < TimesR Then img.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        If RoCompare < Deviation Then img.RotateFlip(RotateFlipType.Rotate90FlipNone)
 
     End Sub
 
