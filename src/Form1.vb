@@ -163,7 +163,6 @@ Public Class Form1
 
     End Sub
     Sub Cuter(ByVal Px As Short, ByVal Py As Short, ByVal recTP As Point)
-        Dim Twi As Byte = 60 '倒角宽度
         Dim Rec As Point
         Rec.X = 256
         Rec.Y = 256 / Pcs
